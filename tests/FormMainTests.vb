@@ -4,6 +4,7 @@ Public Class FormMainTests
     Implements IDisposable
 
     Private Const QR_WITH_CODE As String = "01,04,3200231130,04567890,100.00,20240517,12345678901234567890,A1B2"
+    Private Const HIDE_SCRIPT As String = "WebView21 script $('#top').hide('');$('#ktsm_tip').hide();$('.new_tips0901').hide();$('#foot').hide();$('.teachyou').hide();"
     Private ReadOnly oOut As New IO.StringWriter()
     Private ReadOnly oStdOut As IO.TextWriter = Console.Out
     Private ReadOnly oForm As Form_Main
@@ -75,7 +76,7 @@ Public Class FormMainTests
         Assert.Equal("--allow-file-access-from-files", oOptions.AdditionalBrowserArguments)
         Assert.Equal({"WebView21 navigate http://www.invoice-tools.example/go.aspx?id=chinatax_inv_veri"}, Printed())
         Pump(3500)
-        Assert.Equal({"WebView21 script $('#top').hide('');$('#ktsm_tip').hide();$('.new_tips0901').hide();$('#foot').hide();$('.teachyou').hide();"}, Printed())
+        Assert.Equal({HIDE_SCRIPT}, Printed())
         Assert.Equal("显示无关信息", oForm.btnHideElement.Text)
     End Sub
 
@@ -137,7 +138,7 @@ Public Class FormMainTests
         Printed()
         oForm.btnHideElement.PerformClick()
         Assert.Equal("显示无关信息", oForm.btnHideElement.Text)
-        Assert.Equal({"WebView21 script $('#top').hide('');$('#ktsm_tip').hide();$('.new_tips0901').hide();$('#foot').hide();$('.teachyou').hide();"}, Printed())
+        Assert.Equal({HIDE_SCRIPT}, Printed())
         oForm.btnHideElement.PerformClick()
         Assert.Equal("隐藏无关信息", oForm.btnHideElement.Text)
         Assert.Equal({"WebView21 script $('#top').show();$('#ktsm_tip').show();$('.new_tips0901').show();$('#foot').show();$('.teachyou').show();"}, Printed())
