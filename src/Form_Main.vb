@@ -10,7 +10,7 @@ Public Class Form_Main
     Private bTabPage2Loaded As Boolean = False
     Private bTabPage3Loaded As Boolean = False
     Private oEnvOptions As New CoreWebView2EnvironmentOptions()
-    Private oEnv As CoreWebView2Environment
+    Private oEnv As Task(Of CoreWebView2Environment)
 
 
     ''' <summary>
@@ -28,12 +28,13 @@ Public Class Form_Main
     End Sub
 
     ''' <summary>
-    ''' Every completed navigation, including ones started inside the page, sets the flag and
-    ''' restarts Timer2.
+    ''' Every completed navigation, including ones started inside the page, sets the flag, resets the
+    ''' caption to match the fresh page, whose parts are all shown, and restarts Timer2.
     ''' </summary>
     Private Sub WebView21_NavigationCompleted(sender As Object, e As CoreWebView2NavigationCompletedEventArgs) Handles WebView21.NavigationCompleted
         Try
             bTabPage1Loaded = True
+            btnHideElement.Text = "隐藏无关信息"
             Timer2.Enabled = True
         Catch ex As Exception
             lblStatus.Text = "加载国家税务总局全国增值税发票查验平台页面完成时出错：" & ex.Message
@@ -128,7 +129,7 @@ Public Class Form_Main
 
     ''' <summary>
     ''' It polls every 1500 ms until WebView21 has finished a navigation, then runs one toggle. Each
-    ''' later navigation of WebView21 re-enables this timer and so toggles again.
+    ''' later navigation of WebView21 re-enables this timer and so hides the fresh page's parts again.
     ''' </summary>
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
         Try
@@ -214,7 +215,7 @@ Public Class Form_Main
                         ' Any other first field is parsed as "prefix=fields". Only the text
                         ' between the first and second "=" is split on commas.
                         Dim sSubStr2() As String = sME.Split("="c)
-                        If sSubStr2.Length >= 0 Then
+                        If sSubStr2.Length >= 2 Then
                             sSubStr = sSubStr2(1).Split(","c)
                             Select Case sSubStr(0)
                                 Case "1"
@@ -226,6 +227,8 @@ Public Class Form_Main
                                 Case Else
                                     lblStatus.Text = "无法识别的数据格式(Code:2)。"
                             End Select
+                        Else
+                            lblStatus.Text = "无法识别的数据格式(Code:2)。"
                         End If
                 End Select
                 Return False
@@ -289,7 +292,7 @@ Public Class Form_Main
                         End Select
                     Case Else
                         Dim sSubStr2() As String = sME.Split("="c)
-                        If sSubStr2.Length >= 0 Then
+                        If sSubStr2.Length >= 2 Then
                             sSubStr = sSubStr2(1).Split(","c)
                             Select Case sSubStr(0)
                                 Case "1"
@@ -300,6 +303,8 @@ Public Class Form_Main
                                 Case Else
                                     lblStatus.Text = "无法识别的数据格式(Code:2)。"
                             End Select
+                        Else
+                            lblStatus.Text = "无法识别的数据格式(Code:2)。"
                         End If
                 End Select
             Else
@@ -434,7 +439,8 @@ Public Class Form_Main
     Private Async Sub Form_Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             oEnvOptions.AdditionalBrowserArguments = "--allow-file-access-from-files"
-            oEnv = Await CoreWebView2Environment.CreateAsync(Nothing, Nothing, oEnvOptions)
+            oEnv = CoreWebView2Environment.CreateAsync(Nothing, Nothing, oEnvOptions)
+            Await oEnv
         Catch ex As Exception
             lblStatus.Text = "加载窗体时出错：" & ex.Message
         End Try
@@ -442,9 +448,10 @@ Public Class Form_Main
 
     Private Async Sub Form_Main_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
+            ' Shown can come before Load's creation of oEnv completes, so it is awaited here too.
             ' Initialization is awaited before Source is set, so the control uses oEnv. Setting
             ' Source first would initialize it with a default environment instead.
-            Await WebView21.EnsureCoreWebView2Async(oEnv)
+            Await WebView21.EnsureCoreWebView2Async(Await oEnv)
             Dim sUrl As String = "http://www.invoice-tools.example/go.aspx?id=chinatax_inv_veri"
             WebView21.Source = New Uri(sUrl)
         Catch ex As Exception
@@ -459,7 +466,7 @@ Public Class Form_Main
     Private Async Sub TabPage2_Enter(sender As Object, e As EventArgs) Handles TabPage2.Enter
         Try
             If Not bTabPage2Loaded Then
-                Await WebView22.EnsureCoreWebView2Async(oEnv)
+                Await WebView22.EnsureCoreWebView2Async(Await oEnv)
                 Dim sUrl As String = "http://www.invoice-tools.example/go.aspx?id=InvoiceAssistant"
                 WebView22.Source = New Uri(sUrl)
             End If
@@ -471,7 +478,7 @@ Public Class Form_Main
     Private Async Sub TabPage3_Enter(sender As Object, e As EventArgs) Handles TabPage3.Enter
         Try
             If Not bTabPage3Loaded Then
-                Await WebView23.EnsureCoreWebView2Async(oEnv)
+                Await WebView23.EnsureCoreWebView2Async(Await oEnv)
                 Dim sUrl As String = "http://www.invoice-tools.example/go.aspx?id=InvoiceAssistant_contribute"
                 WebView23.Source = New Uri(sUrl)
             End If

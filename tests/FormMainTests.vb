@@ -72,9 +72,9 @@ Public Class FormMainTests
 
     <Fact>
     Public Sub Shown_NavigatesTab1ThenHidesIrrelevantPartsOnce()
-        Dim oOptions As Object = GetType(Form_Main).GetField("oEnvOptions", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oForm)
-        Assert.Equal("--allow-file-access-from-files", oOptions.AdditionalBrowserArguments)
-        Assert.Equal({"WebView21 navigate http://www.invoice-tools.example/go.aspx?id=chinatax_inv_veri"}, Printed())
+        ' The stand-in, like the browser, makes the environment later than Shown comes.
+        Assert.Equal({"WebView21 environment --allow-file-access-from-files",
+            "WebView21 navigate http://www.invoice-tools.example/go.aspx?id=chinatax_inv_veri"}, Printed())
         Pump(3500)
         Assert.Equal({HIDE_SCRIPT}, Printed())
         Assert.Equal("显示无关信息", oForm.btnHideElement.Text)

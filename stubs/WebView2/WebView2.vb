@@ -1,13 +1,18 @@
 ' A stand-in for the WebView2 browser: it renders nothing. It writes each navigation and each script
-' to standard output, so that what the program hands the browser can be seen.
+' to standard output, and the environment that each control is started with, so that what the program
+' hands the browser can be seen.
 Namespace Core
     Public Class CoreWebView2EnvironmentOptions
         Public Property AdditionalBrowserArguments As String
     End Class
 
     Public Class CoreWebView2Environment
-        Public Shared Function CreateAsync(browserExecutableFolder As String, userDataFolder As String, options As CoreWebView2EnvironmentOptions) As Task(Of CoreWebView2Environment)
-            Return Task.FromResult(New CoreWebView2Environment())
+        Friend oOptions As CoreWebView2EnvironmentOptions
+
+        ''' <summary>Like the browser, which it starts first, this completes some time after the call.</summary>
+        Public Shared Async Function CreateAsync(browserExecutableFolder As String, userDataFolder As String, options As CoreWebView2EnvironmentOptions) As Task(Of CoreWebView2Environment)
+            Await Task.Delay(100)
+            Return New CoreWebView2Environment With {.oOptions = options}
         End Function
     End Class
 
@@ -40,7 +45,9 @@ Namespace WinForms
             End Set
         End Property
 
+        ''' <summary>Prints the browser arguments of the environment; Nothing stands for the default one.</summary>
         Public Function EnsureCoreWebView2Async(environment As Core.CoreWebView2Environment) As Task
+            Console.WriteLine(Name & " environment " & If(environment Is Nothing, "default", environment.oOptions?.AdditionalBrowserArguments))
             Return Task.CompletedTask
         End Function
 
