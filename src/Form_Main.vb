@@ -2,10 +2,9 @@ Imports Microsoft.Web.WebView2.Core
 
 Public Class Form_Main
     ''' <summary>
-    ''' Keys.NumLock has value 144. A value of 1 means the next NumLock clears the box, and 2 means
-    ''' it triggers the fill.
+    ''' A value of 1 means the next NumLock clears the box, and 2 means it triggers the fill.
     ''' </summary>
-    Private iKeyCode144 As Integer = 1
+    Private iNumLockPress As Integer = 1
     Private bTabPage1Loaded As Boolean = False
     Private bTabPage2Loaded As Boolean = False
     Private bTabPage3Loaded As Boolean = False
@@ -97,12 +96,12 @@ Public Class Form_Main
                 Case Keys.NumLock
                     ' NumLock presses work in pairs. The first clears the box for fresh input and
                     ' the second starts the fill.
-                    If iKeyCode144 = 1 Then
-                        iKeyCode144 = 2
+                    If iNumLockPress = 1 Then
+                        iNumLockPress = 2
                         rtxtQrCodeText.Text = ""
                     Else
                         Timer1.Enabled = True
-                        iKeyCode144 = 1
+                        iNumLockPress = 1
                     End If
             End Select
         Catch ex As Exception
