@@ -157,26 +157,26 @@ Public Class Form_Main
     ''' </summary>
     Private Function GetQrCodeInfo(ByRef sFPDM As String, ByRef sFPHM As String, ByRef sKPRQ As String, ByRef sKJJE As String) As Boolean
         Try
-            Dim sME As String = rtxtQrCodeText.Text
-            sME = sME.Replace(vbLf, "").Trim()
-            rtxtQrCodeText.Text = sME
-            If sME.Length = 0 Then
+            Dim sQrCodeText As String = rtxtQrCodeText.Text
+            sQrCodeText = sQrCodeText.Replace(vbLf, "").Trim()
+            rtxtQrCodeText.Text = sQrCodeText
+            If sQrCodeText.Length = 0 Then
                 Return False
             End If
 
             ' Full-width 。，． mean the input method was in Chinese mode during the scan. The comma
             ' split below would then find nothing, so such text is rejected up front.
-            If sME.IndexOf("。") >= 0 Or sME.IndexOf("，") >= 0 Or sME.IndexOf("．") >= 0 Then
+            If sQrCodeText.IndexOf("。") >= 0 Or sQrCodeText.IndexOf("，") >= 0 Or sQrCodeText.IndexOf("．") >= 0 Then
                 lblStatus.Text = "请先将输入法切换至英文半角状态。"
                 Return False
             End If
 
-            If sME.IndexOf(",") < 0 Then
+            If sQrCodeText.IndexOf(",") < 0 Then
                 lblStatus.Text = "无法识别的数据格式。"
                 Return False
             End If
 
-            Dim sSubStr() As String = sME.Split(","c)
+            Dim sSubStr() As String = sQrCodeText.Split(","c)
             ' Only the first eight fields are trimmed. Any later fields are kept but never read.
             If sSubStr.Length >= 8 Then
                 sSubStr(0) = sSubStr(0).Trim()
@@ -213,7 +213,7 @@ Public Class Form_Main
                     Case Else
                         ' Any other first field is parsed as "prefix=fields". Only the text
                         ' between the first and second "=" is split on commas.
-                        Dim sSubStr2() As String = sME.Split("="c)
+                        Dim sSubStr2() As String = sQrCodeText.Split("="c)
                         If sSubStr2.Length >= 2 Then
                             sSubStr = sSubStr2(1).Split(","c)
                             Select Case sSubStr(0)
@@ -243,24 +243,24 @@ Public Class Form_Main
 
     Private Sub GetQrCodeText()
         Try
-            Dim sME As String = rtxtQrCodeText.Text
-            sME = sME.Replace(vbLf, "").Trim()
-            rtxtQrCodeText.Text = sME
-            If sME.Length = 0 Then
+            Dim sQrCodeText As String = rtxtQrCodeText.Text
+            sQrCodeText = sQrCodeText.Replace(vbLf, "").Trim()
+            rtxtQrCodeText.Text = sQrCodeText
+            If sQrCodeText.Length = 0 Then
                 Exit Sub
             End If
 
-            If sME.IndexOf("。") >= 0 Or sME.IndexOf("，") >= 0 Or sME.IndexOf("．") >= 0 Then
+            If sQrCodeText.IndexOf("。") >= 0 Or sQrCodeText.IndexOf("，") >= 0 Or sQrCodeText.IndexOf("．") >= 0 Then
                 lblStatus.Text = "请先将输入法切换至英文半角状态。"
                 Exit Sub
             End If
 
-            If sME.IndexOf(",") < 0 Then
+            If sQrCodeText.IndexOf(",") < 0 Then
                 lblStatus.Text = "无法识别的数据格式。"
                 Exit Sub
             End If
 
-            Dim sSubStr() As String = sME.Split(","c)
+            Dim sSubStr() As String = sQrCodeText.Split(","c)
             If sSubStr.Length >= 8 Then
                 sSubStr(0) = sSubStr(0).Trim()
                 sSubStr(1) = sSubStr(1).Trim()
@@ -290,7 +290,7 @@ Public Class Form_Main
                                 lblStatus.Text = "无法识别的数据格式(Code:1)。"
                         End Select
                     Case Else
-                        Dim sSubStr2() As String = sME.Split("="c)
+                        Dim sSubStr2() As String = sQrCodeText.Split("="c)
                         If sSubStr2.Length >= 2 Then
                             sSubStr = sSubStr2(1).Split(","c)
                             Select Case sSubStr(0)
