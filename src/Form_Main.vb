@@ -329,7 +329,7 @@ Public Class Form_Main
                     "$('.new_tips0901').hide();" &
                     "$('#foot').hide();" &
                     "$('.teachyou').hide();"
-                Dim oReturn As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
             Else
                 btnHideElement.Text = "隐藏无关信息"
                 sScript = "$('#top').show();" &
@@ -337,7 +337,7 @@ Public Class Form_Main
                     "$('.new_tips0901').show();" &
                     "$('#foot').show();" &
                     "$('.teachyou').show();"
-                Dim oReturn As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
             End If
         Catch ex As Exception
             lblStatus.Text = "隐藏无关信息时出错：" & ex.Message
@@ -353,7 +353,7 @@ Public Class Form_Main
                 "$('.new_tips0901').show();" &
                 "$('#foot').show();" &
                 "$('.teachyou').show();"
-            Dim oReturn As String = Await WebView21.ExecuteScriptAsync(sScript)
+            Await WebView21.ExecuteScriptAsync(sScript)
         Catch ex As Exception
             lblStatus.Text = "显示无关信息时出错：" & ex.Message
         End Try
@@ -386,25 +386,25 @@ Public Class Form_Main
             If GetQrCodeInfo(sFPDM, sFPHM, sKPRQ, sKJJE) Then
                 'fpdm
                 sScript = "$('#fpdm').focus();"
-                Dim oReturn1 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 sScript = "$('#fpdm').val('" & EscapeJs(sFPDM) & "');"
-                Dim oReturn2 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 'fphm
                 sScript = "$('#fphm').focus();"
-                Dim oReturn3 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 sScript = "$('#fphm').val('" & EscapeJs(sFPHM) & "');"
-                Dim oReturn4 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 'kprq
                 sScript = "$('#kprq').val('" & EscapeJs(sKPRQ) & "');"
-                Dim oReturn5 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 'kjje
                 sScript = "$('#kjje').focus();"
-                Dim oReturn6 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 sScript = "$('#kjje').val('" & EscapeJs(sKJJE) & "');"
-                Dim oReturn7 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 'Yzm
                 sScript = "$('#yzm').focus();"
-                Dim oReturn8 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
                 'rtxtQrCodeText
                 rtxtQrCodeText.Text = ""
             End If
@@ -422,10 +422,10 @@ Public Class Form_Main
             Dim sScript As String = ""
             If sElement <> "#kprq" Then
                 sScript = "$('" & sElement & "').focus();"
-                Dim oReturn1 As String = Await WebView21.ExecuteScriptAsync(sScript)
+                Await WebView21.ExecuteScriptAsync(sScript)
             End If
             sScript = "$('" & sElement & "').val('" & EscapeJs(sValue) & "');"
-            Dim oReturn2 As String = Await WebView21.ExecuteScriptAsync(sScript)
+            Await WebView21.ExecuteScriptAsync(sScript)
         Catch ex As Exception
             lblStatus.Text = "自动输入内容时出错：" & ex.Message
         End Try
